@@ -169,9 +169,9 @@ Public Class Form1
         Me.Visible = False
         If Me.WindowState <> FormWindowState.Normal Then
             ' This keeps the 294x199 form inside the working area's lower right. For example, with
-            ' Right = 1920 the form's Left is 1620.
-            Me.Left = Screen.PrimaryScreen.WorkingArea.Right - 300
-            Me.Top = Screen.PrimaryScreen.WorkingArea.Height - 202
+            ' Right = 1920 the form's Left is 1620. X and Y are set together, since Mono keeps only
+            ' the last one set while the form is minimized.
+            Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Right - 300, Screen.PrimaryScreen.WorkingArea.Height - 202)
         End If
         Me.Show()
         Me.WindowState = FormWindowState.Normal
@@ -407,8 +407,7 @@ Public Class Form1
 
 
         Me.Hide()
-        Me.Left = Screen.PrimaryScreen.WorkingArea.Right - 300
-        Me.Top = Screen.PrimaryScreen.WorkingArea.Height - 202
+        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Right - 300, Screen.PrimaryScreen.WorkingArea.Height - 202)
         ' The OS is detected by the substrings "7" and "8" in OSFullName, and only "8" sets
         ' WindowsE.
         If My.Computer.Info.OSFullName.Contains("7") Or My.Computer.Info.OSFullName.Contains("8") Then
