@@ -360,9 +360,9 @@ Public Class Form1
                 Me.Location = New Point(0, 0)
             End If
 
-            ' The form snaps to the top-right corner. With ScreenWidth 1920 and width 294, any X
-            ' above 1634 with Y below 8 becomes (1626,0).
-            If Me.Location.X > ((ScreenWidth - Me.Size.Width) + 8) And Me.Location.Y < 8 Then
+            ' The form snaps to the top-right corner when dropped within 8 px of it. With ScreenWidth
+            ' 1920 and width 294, any X above 1618 with Y below 8 becomes (1626,0).
+            If Me.Location.X > ((ScreenWidth - Me.Size.Width) - 8) And Me.Location.Y < 8 Then
 
                 Me.Location = New Point((ScreenWidth - Me.Size.Width), 0)
             End If
