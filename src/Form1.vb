@@ -47,6 +47,8 @@ Public Class Form1
         ShowWifiStatus.StartInfo.UseShellExecute = False
         ShowWifiStatus.StartInfo.CreateNoWindow = True
         ShowWifiStatus.Start()
+        ' The stop must finish before WifiState asks for the status.
+        ShowWifiStatus.WaitForExit()
         ' Set before WifiState so that, when output is not read, the "Stopped" keyword in
         ' WifiState's match still shows the stopped icon.
         StateOfWifi = "Stopped"
