@@ -65,7 +65,7 @@ Public Class HotSpotTests
 
     <Fact>
     Public Sub PollAndCheckShowTheStatusAndReloadNameAndPassword()
-        RunNetsh("wlan set hostednetwork mode=allow ssid=Spot key=password1")
+        SetUpBefore()
         RunNetsh("wlan start hostednetwork")
         StartShown()
         WriteSetting("WifiName", "Other Spot")
@@ -95,8 +95,7 @@ Public Class HotSpotTests
 
     <Fact>
     Public Sub AutoRecoverResetsStopsAndStartsAStoppedHotSpotFromTheNextTick()
-        RunNetsh("wlan set hostednetwork mode=allow ssid=Spot key=password1")
-        WriteSetting("WifiName", "Spot")
+        SetUpBefore()
         StartShown()
         Form.AutoRecover.Checked = True
         Assert.Equal("True", Setting("AutoRecover"))

@@ -21,14 +21,15 @@ Public MustInherit Class MachineTest
         Directory.CreateDirectory(Folder)
         Environment.SetEnvironmentVariable("WIFISPOT_MACHINE", Folder)
         Registry.LocalMachine.DeleteSubKeyTree("Software\WifiSpot", False)
-        Describe("[Win32_OperatingSystem]", "[Win32_OperatingSystem]")
+        Describe()
     End Sub
 
     ''' <summary>
-    ''' Describes the shipped machine with one text of its description replaced.
+    ''' Describes the shipped machine, with one text of its description replaced if Text is given.
     ''' </summary>
-    Protected Sub Describe(ByVal Text As String, ByVal Replacement As String)
-        File.WriteAllText(Path.Combine(Folder, "machine.txt"), File.ReadAllText(Path.Combine(OutputFolder, "machine.txt")).Replace(Text, Replacement))
+    Protected Sub Describe(Optional ByVal Text As String = Nothing, Optional ByVal Replacement As String = Nothing)
+        Dim Shipped As String = File.ReadAllText(Path.Combine(OutputFolder, "machine.txt"))
+        File.WriteAllText(Path.Combine(Folder, "machine.txt"), If(Text Is Nothing, Shipped, Shipped.Replace(Text, Replacement)))
     End Sub
 
     ''' <summary>
@@ -126,6 +127,15 @@ Public MustInherit Class MachineTest
             Netsh.StandardOutput.ReadToEnd()
             Netsh.WaitForExit()
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Sets the hot spot up as an earlier Set up did: through the netsh stand-in, and its name in the
+    ''' registry.
+    ''' </summary>
+    Protected Shared Sub SetUpBefore()
+        RunNetsh("wlan set hostednetwork mode=allow ssid=Spot key=password1")
+        WriteSetting("WifiName", "Spot")
     End Sub
 
     Protected Function ShownRunning() As Boolean

@@ -15,8 +15,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub AutoStartIsSavedAndStartsTheHotSpotOnTheNextStart()
-        RunNetsh("wlan set hostednetwork mode=allow ssid=Spot key=password1")
-        WriteSetting("WifiName", "Spot")
+        SetUpBefore()
         Start()
         Form.AutoStartWifi.Checked = True
         Raise(Form.AutoStartWifi, "OnMouseUp", LeftClick(1))
@@ -32,7 +31,7 @@ Public Class StartTests
     <Fact>
     Public Sub OnWindows8NetshOutputIsNotRead()
         Describe("Windows 7 Professional", "Windows 8 Pro")
-        RunNetsh("wlan set hostednetwork mode=allow ssid=Spot key=password1")
+        SetUpBefore()
         StartShown()
         Assert.True(CBool(GetType(Form1).GetField("WindowsE", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form)))
         Form.Button3.PerformClick()

@@ -48,7 +48,7 @@ Public Class WindowTests
 
     <Fact>
     Public Sub ExitHidesTheTrayIconStopsTheHotSpotAndEnds()
-        RunNetsh("wlan set hostednetwork mode=allow ssid=Spot key=password1")
+        SetUpBefore()
         RunNetsh("wlan start hostednetwork")
         Start()
         Raise(Form.ExitPic, "OnClick", EventArgs.Empty)
