@@ -37,7 +37,7 @@ Public Class Form1
     Public Sub StoptWifiEvent()
         Dim ShowWifiStatus As New Process
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/K netsh wlan stop hostednetwork"
+        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan stop hostednetwork"
         If WindowsE Then
             ShowWifiStatus.StartInfo.RedirectStandardOutput = False
         Else
@@ -58,7 +58,7 @@ Public Class Form1
     Public Sub StartWifiEvent()
         Dim ShowWifiStatus As New Process
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/K netsh wlan start hostednetwork"
+        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan start hostednetwork"
         ShowWifiStatus.StartInfo.UseShellExecute = False
         If WindowsE Then
             ShowWifiStatus.StartInfo.RedirectStandardOutput = False
@@ -82,7 +82,7 @@ Public Class Form1
     Public Sub CheckForWifiDevice()
         Dim ShowWifiStatus As New Process
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/K netsh wlan show interfaces"
+        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan show interfaces"
         If WindowsE Then
             ShowWifiStatus.StartInfo.RedirectStandardOutput = False
         Else
@@ -107,7 +107,7 @@ Public Class Form1
         Dim WifiStatus As Boolean = False
         Dim ShowWifiStatus As New Process
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/K netsh wlan show hostednetwork"
+        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan show hostednetwork"
         If WindowsE Then
             ShowWifiStatus.StartInfo.RedirectStandardOutput = False
         Else
@@ -288,7 +288,7 @@ Public Class Form1
 
 
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/K netsh wlan show hostednetwork"
+        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan show hostednetwork"
         If WindowsE Then
             ShowWifiStatus.StartInfo.RedirectStandardOutput = False
         Else
@@ -555,7 +555,7 @@ Public Class Form1
 
         Dim ShowWifiStatus As New Process
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/K netsh wlan show interfaces"
+        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan show interfaces"
         If WindowsE Then
             ShowWifiStatus.StartInfo.RedirectStandardOutput = False
         Else
@@ -581,7 +581,7 @@ Public Class Form1
 
 
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/K netsh wlan show hostednetwork"
+        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan show hostednetwork"
         If WindowsE Then
             ShowWifiStatus.StartInfo.RedirectStandardOutput = False
         Else

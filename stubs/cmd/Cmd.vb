@@ -1,6 +1,7 @@
-' Stand-in for Windows' cmd.exe: "cmd.exe /K <program> <arguments>" runs the program, found on PATH
-' with ".exe" added as Windows does, on the same output, and then ends with its exit code instead
-' of staying open.
+' Stand-in for Windows' cmd.exe: "cmd.exe /C <program> <arguments>" runs the program, found on PATH
+' with ".exe" added as Windows does, on the same output, and then ends with its exit code. With /K
+' the shell stays open after the program, as Windows' does, until it is ended: no further command
+' comes to it here.
 Module Cmd
 
     Function Main(ByVal args() As String) As Integer
@@ -14,6 +15,9 @@ Module Cmd
         Next
         Dim Command As Process = Process.Start(New ProcessStartInfo(Program, String.Join(" ", Arguments)) With {.UseShellExecute = False})
         Command.WaitForExit()
+        If args(0).ToUpperInvariant() = "/K" Then
+            Threading.Thread.Sleep(Threading.Timeout.Infinite)
+        End If
         Return Command.ExitCode
     End Function
 End Module
