@@ -605,7 +605,6 @@ Public Class Form1
             ' Recovery runs in this order: reset the adapter, stop the hosted network, then start
             ' it again.
             If AutoRecoverWifi Then
-                MsgBox("")
                 Button5.PerformClick()
                 Button4.PerformClick()
                 Button3.PerformClick()

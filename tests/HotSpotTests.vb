@@ -106,7 +106,7 @@ Public Class HotSpotTests
 
         Raise(Form.Timer1, "OnTick", EventArgs.Empty)
         Assert.Empty(Clicked)
-        Assert.Equal("", MessageFrom(Sub() Raise(Form.Timer1, "OnTick", EventArgs.Empty)))
+        Assert.Null(MessageFrom(Sub() Raise(Form.Timer1, "OnTick", EventArgs.Empty)))
         Assert.Equal({"Reset", "Stop", "Start"}, Clicked)
         Assert.Equal(2, State("setupapi.log").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length)
         Assert.True(HotSpotStarted())
