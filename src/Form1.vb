@@ -75,7 +75,11 @@ Public Class Form1
                 StateOfWifi = ShowWifiStatus.StandardOutput.ReadToEnd
             End If
         End If
-
+        ' When output is not read, netsh's exit code tells whether the hot spot started.
+        If WindowsE Then
+            ShowWifiStatus.WaitForExit()
+            If ShowWifiStatus.ExitCode = 0 Then StateOfWifi = "Started"
+        End If
 
         WifiState()
     End Sub

@@ -29,14 +29,20 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub OnWindows8NetshOutputIsNotRead()
+    Public Sub OnWindows8NetshOutputIsNotReadButStartAndStopShowTheStatus()
         Describe("Windows 7 Professional", "Windows 8 Pro")
-        SetUpBefore()
         StartShown()
         Assert.True(CBool(GetType(Form1).GetField("WindowsE", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form)))
         Form.Button3.PerformClick()
-        Assert.True(Eventually(AddressOf HotSpotStarted))
-        Assert.Null(Form.StateOfWifi)
+        Assert.False(HotSpotStarted())
+        Assert.False(ShownRunning())
+
+        SetUpBefore()
+        Form.Button3.PerformClick()
+        Assert.True(HotSpotStarted())
+        Assert.Equal("Started", Form.StateOfWifi)
+        Assert.Equal("Wifi hot spot is running..", Form.WifiStateLabel.Text)
+        Assert.True(ShownRunning())
         Form.Button4.PerformClick()
         Assert.Equal("Stopped", Form.StateOfWifi)
         Assert.Equal("Wifi hot spot has stopped..", Form.WifiStateLabel.Text)
