@@ -474,7 +474,7 @@ Public Class Form1
                 For Each wmi As ManagementObject In Search.Get()
                     ' The PnP entity whose Caption equals the adapter description supplies the
                     ' class GUID and device ID that DeviceHelper needs.
-                    If wmi("Caption").ToString() = Ns.Description Then
+                    If CStr(wmi("Caption")) = Ns.Description Then
 
                         For Each item As PropertyData In wmi.Properties
 

@@ -5,7 +5,8 @@ Public Class ResetTests
     Const WifiAdapter As String = "PCI\VEN_168C&DEV_002B&SUBSYS_30A117AA&REV_01\4&2A6CB27C&0&00E1"
 
     <Fact>
-    Public Sub ResetDisablesThenEnablesTheWifiAdapter()
+    Public Sub ResetDisablesThenEnablesTheWifiAdapterPassingEntitiesWithoutCaption()
+        Describe("Caption=USB Root Hub", "Caption=")
         StartShown()
         Form.Button5.PerformClick()
         Assert.Equal({"disable " & NetClass & " " & WifiAdapter, "enable " & NetClass & " " & WifiAdapter}, File.ReadAllLines(Path.Combine(Folder, "setupapi.log")))

@@ -1,7 +1,8 @@
 ' Stand-in for Windows' System.Management (WMI), referenced by WifiSpot only when built off Windows:
 ' it answers "SELECT * FROM <class> [WHERE <property> = '<value>']" from the objects described in
 ' machine.txt, in the folder that WIFISPOT_MACHINE names, else in the program's own folder. Each
-' [<class>] section of that file is one object, each <property>=<value> line under it a property.
+' [<class>] section of that file is one object, each <property>=<value> line under it a property;
+' an empty value stands for a null one.
 
 Public Class ManagementObjectSearcher
 
@@ -65,7 +66,7 @@ Public Class PropertyData
 
     Public Sub New(ByVal name As String, ByVal value As String)
         Me.Name = name
-        Me.Value = value
+        Me.Value = If(value = "", Nothing, value)
     End Sub
 End Class
 
