@@ -199,7 +199,7 @@ Public Class Form1
             Write.SetValue("WifiPassword", WifiPassword)
             Write.Close()
         Catch ex As Exception
-
+            MsgBox("The hot spot name and password could not be saved: " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
