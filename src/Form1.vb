@@ -34,7 +34,7 @@ Public Class Form1
     ''' This is filled by GetNetworkAdapterNames and compared with NetworkInterface.Description.
     ''' </summary>
     Dim DeviceName
-    Public Sub StoptWifiEvent()
+    Public Sub StopWifiEvent()
         Dim ShowWifiStatus As New Process
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
         ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan stop hostednetwork"
@@ -253,7 +253,7 @@ Public Class Form1
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Cursor = Cursors.WaitCursor
-        StoptWifiEvent()
+        StopWifiEvent()
         Cursor = Cursors.Default
     End Sub
 
@@ -341,7 +341,7 @@ Public Class Form1
         ' The tray icon is hidden first so it does not linger after exit. Closing always stops the
         ' hosted network.
         NotifyIcon1.Visible = False
-        StoptWifiEvent()
+        StopWifiEvent()
     End Sub
 
     Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
@@ -389,7 +389,7 @@ Public Class Form1
     End Sub
 
     Private Sub StopWifi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopWifi.Click
-        StoptWifiEvent()
+        StopWifiEvent()
     End Sub
 
     Private Sub ShowWifiSpotToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowWifiSpotToolStripMenuItem.Click
