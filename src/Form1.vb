@@ -71,9 +71,7 @@ Public Class Form1
         ' StandardOutput may only be read when RedirectStandardOutput is True, so this guard must
         ' stay in step with the WindowsE branch above.
         If WindowsE = False Then
-            If WindowsE = False Then
-                StateOfWifi = ShowWifiStatus.StandardOutput.ReadToEnd
-            End If
+            StateOfWifi = ShowWifiStatus.StandardOutput.ReadToEnd
         End If
         ' When output is not read, netsh's exit code tells whether the hot spot started.
         If WindowsE Then
