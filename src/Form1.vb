@@ -35,20 +35,20 @@ Public Class Form1
     ''' </summary>
     Dim DeviceName
     Public Sub StopWifiEvent()
-        Dim ShowWifiStatus As New Process
-        ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan stop hostednetwork"
+        Dim StopHotSpot As New Process
+        StopHotSpot.StartInfo.FileName = "cmd.exe"
+        StopHotSpot.StartInfo.Arguments = "/C netsh wlan stop hostednetwork"
         If WindowsE Then
-            ShowWifiStatus.StartInfo.RedirectStandardOutput = False
+            StopHotSpot.StartInfo.RedirectStandardOutput = False
         Else
-            ShowWifiStatus.StartInfo.RedirectStandardOutput = True
+            StopHotSpot.StartInfo.RedirectStandardOutput = True
         End If
 
-        ShowWifiStatus.StartInfo.UseShellExecute = False
-        ShowWifiStatus.StartInfo.CreateNoWindow = True
-        ShowWifiStatus.Start()
+        StopHotSpot.StartInfo.UseShellExecute = False
+        StopHotSpot.StartInfo.CreateNoWindow = True
+        StopHotSpot.Start()
         ' The stop must finish before WifiState asks for the status.
-        ShowWifiStatus.WaitForExit()
+        StopHotSpot.WaitForExit()
         ' Set before WifiState so that, when output is not read, the "Stopped" keyword in
         ' WifiState's match still shows the stopped icon.
         StateOfWifi = "Stopped"
@@ -56,27 +56,27 @@ Public Class Form1
     End Sub
 
     Public Sub StartWifiEvent()
-        Dim ShowWifiStatus As New Process
-        ShowWifiStatus.StartInfo.FileName = "cmd.exe"
-        ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan start hostednetwork"
-        ShowWifiStatus.StartInfo.UseShellExecute = False
+        Dim StartHotSpot As New Process
+        StartHotSpot.StartInfo.FileName = "cmd.exe"
+        StartHotSpot.StartInfo.Arguments = "/C netsh wlan start hostednetwork"
+        StartHotSpot.StartInfo.UseShellExecute = False
         If WindowsE Then
-            ShowWifiStatus.StartInfo.RedirectStandardOutput = False
+            StartHotSpot.StartInfo.RedirectStandardOutput = False
         Else
-            ShowWifiStatus.StartInfo.RedirectStandardOutput = True
+            StartHotSpot.StartInfo.RedirectStandardOutput = True
         End If
 
-        ShowWifiStatus.StartInfo.CreateNoWindow = True
-        ShowWifiStatus.Start()
+        StartHotSpot.StartInfo.CreateNoWindow = True
+        StartHotSpot.Start()
         ' StandardOutput may only be read when RedirectStandardOutput is True, so this guard must
         ' stay in step with the WindowsE branch above.
         If WindowsE = False Then
-            StateOfWifi = ShowWifiStatus.StandardOutput.ReadToEnd
+            StateOfWifi = StartHotSpot.StandardOutput.ReadToEnd
         End If
         ' When output is not read, netsh's exit code tells whether the hot spot started.
         If WindowsE Then
-            ShowWifiStatus.WaitForExit()
-            If ShowWifiStatus.ExitCode = 0 Then StateOfWifi = "Started"
+            StartHotSpot.WaitForExit()
+            If StartHotSpot.ExitCode = 0 Then StateOfWifi = "Started"
         End If
 
         WifiState()
