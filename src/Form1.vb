@@ -478,12 +478,12 @@ Public Class Form1
 
                             If Not IsNothing(item.Name) Then
 
-                                If item.Name.ToString() = "ClassGuid" Then
+                                If item.Name = "ClassGuid" Then
 
                                     Guid = item.Value.ToString()
                                 End If
 
-                                If item.Name.ToString() = "DeviceID" Then
+                                If item.Name = "DeviceID" Then
 
                                     DeviceId = item.Value.ToString()
                                 End If
@@ -505,14 +505,14 @@ Public Class Form1
         ' Disable and enable sit in separate Try blocks, so the enable still runs if the disable
         ' throws.
         Try
-            Dim myGuid As New System.Guid(Guid.ToString)
+            Dim myGuid As New System.Guid(Guid)
             DeviceHelper.SetDeviceEnabled(myGuid, DeviceId, False)
         Catch ex As Exception
 
         End Try
 
         Try
-            Dim myGuid As New System.Guid(Guid.ToString)
+            Dim myGuid As New System.Guid(Guid)
             DeviceHelper.SetDeviceEnabled(myGuid, DeviceId, True)
         Catch ex As Exception
 
