@@ -106,7 +106,6 @@ Public Class Form1
     End Sub
 
     Public Sub WifiState()
-        Dim WifiStatus As Boolean = False
         Dim ShowWifiStatus As New Process
         ShowWifiStatus.StartInfo.FileName = "cmd.exe"
         ShowWifiStatus.StartInfo.Arguments = "/C netsh wlan show hostednetwork"
@@ -121,12 +120,6 @@ Public Class Form1
         ShowWifiStatus.Start()
         If WindowsE = False Then
             StateOfWifi = ShowWifiStatus.StandardOutput.ReadToEnd
-        End If
-
-        If InStr(StateOfWifi, "Not available") Then
-            WifiStatus = False
-        Else
-            WifiStatus = True
         End If
 
         ' The stopped keywords are tested first, so text holding both a stopped and a started
@@ -283,8 +276,6 @@ Public Class Form1
     End Function
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim WifiStatus As Boolean = False
-
         Dim ShowWifiStatus As New Process
         Cursor = Cursors.WaitCursor
 
@@ -302,12 +293,6 @@ Public Class Form1
         ShowWifiStatus.Start()
         If WindowsE = False Then
             StateOfWifi = ShowWifiStatus.StandardOutput.ReadToEnd
-        End If
-
-        If InStr(StateOfWifi, "Not available") Then
-            WifiStatus = False
-        Else
-            WifiStatus = True
         End If
 
         If InStr(StateOfWifi, "Not started") Or InStr(StateOfWifi, "network stopped") Or InStr(StateOfWifi, "Not available") Then
@@ -450,8 +435,6 @@ Public Class Form1
     Sub DisplayTypeAndAddress()
 
         Dim Ns As NetworkInterface
-        Dim ipGlobParam As IPGlobalProperties
-        ipGlobParam = IPGlobalProperties.GetIPGlobalProperties()
         Dim Guid As String
         Dim DeviceId As String
         Dim networkInterfaces() As NetworkInterface = NetworkInterface.GetAllNetworkInterfaces()
