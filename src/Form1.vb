@@ -263,7 +263,7 @@ Public Class Form1
     ''' The result comes back only through DeviceName. When several adapters match, the last one
     ''' wins. When none match, DeviceName keeps its earlier value.
     ''' </summary>
-    Private Function GetNetworkAdapterNames() As String
+    Private Sub GetNetworkAdapterNames()
         Try
             Dim searcher As New ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_NetworkAdapter WHERE NetConnectionID = 'Wireless Network Connection'")
 
@@ -273,7 +273,7 @@ Public Class Form1
         Catch e As ManagementException
             MessageBox.Show("An error occurred while querying for WMI data: " & e.Message)
         End Try
-    End Function
+    End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim ShowWifiStatus As New Process
